@@ -1,0 +1,83 @@
+Imports System.IO
+Imports System.Net
+
+Public Class FavIcon
+    ''' <summary>
+    ''' Returns Nothing on any failure, such as a network error, a bad address or data that is not
+    ''' an image. Callers must handle Nothing.
+    ''' </summary>
+    Public Shared Function GetFavIcon(ByVal PageURL As String) As Image
+        Dim ImageURL As String = ""
+
+        Try
+            If PageURL.ToLower.StartsWith("http://") = False And PageURL.ToLower.StartsWith("https://") = False Then
+                PageURL = "http://" & PageURL
+            End If
+
+            ImageURL = GetFavIconURL(PageURL)
+
+            Dim HttpWR As HttpWebRequest = WebRequest.Create(ImageURL)
+            HttpWR.Method = "GET"
+
+            Dim HttpWReply As HttpWebResponse = HttpWR.GetResponse()
+
+            Dim HttpS As Stream = HttpWReply.GetResponseStream()
+
+            Dim I As Image = Image.FromStream(HttpS)
+
+            HttpS.Close()
+            HttpWReply.Close()
+
+            Return I
+
+        Catch E As Exception
+            Return Nothing
+        End Try
+
+    End Function
+
+    Private Shared Function GetFavIconURL(ByVal PageURL As String) As String
+
+        Dim U As Uri = New Uri(PageURL)
+
+        Dim HttpWR As HttpWebRequest = WebRequest.Create(U)
+        HttpWR.Method = "GET"
+
+        Dim HttpWReply As HttpWebResponse = HttpWR.GetResponse()
+
+        Dim HmtlS As Stream = HttpWReply.GetResponseStream()
+        Dim SR As StreamReader = New StreamReader(HmtlS)
+
+        ' The page is lowercased so the rel comparison below matches regardless of the page's
+        ' case.
+        Dim Html As String = SR.ReadToEnd.ToLower
+
+        SR.Close()
+        HmtlS.Close()
+        HttpWReply.Close()
+
+        ' load the html into ihtmldocument2 object
+        Dim HDoc As mshtml.IHTMLDocument2 = New mshtml.HTMLDocumentClass
+        With HDoc
+            .write(New Object() {Html})
+            .close()
+        End With
+
+        Dim H As Integer
+
+        Dim LL As mshtml.IHTMLLinkElement
+        ' loop through link elements
+        For H = 0 To HDoc.all.tags("link").length - 1
+            LL = HDoc.all.tags("link").item(H)
+            ' Only the exact rel value "shortcut icon" is recognised. Any other value leads to the
+            ' fallback.
+            If LL.rel = "shortcut icon" Then
+                Dim ULink As New Uri(U, LL.href)
+                Return ULink.ToString
+            End If
+        Next
+        ' No icon link found: fall back to the root /favicon.ico
+        Return (U.Scheme & "://" & U.Host & "/favicon.ico")
+    End Function
+
+End Class
