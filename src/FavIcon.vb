@@ -77,7 +77,7 @@ Public Class FavIcon
             End If
         Next
         ' No icon link found: fall back to the root /favicon.ico
-        Return (U.Scheme & "://" & U.Host & "/favicon.ico")
+        Return (U.Scheme & "://" & U.Authority & "/favicon.ico")
     End Function
 
 End Class

@@ -179,7 +179,7 @@ Namespace Global.AxSHDocVw
         End Sub
 
         ''' <summary>Fetches the current page again, without asking BeforeNavigate2.</summary>
-        Public Overrides Sub Refresh()
+        Public Shadows Sub Refresh()
             If LocationURL <> "" Then Load(LocationURL, HistoryIndex)
         End Sub
 

@@ -1,0 +1,177 @@
+Public Class BrowserTests
+    Inherits ProgramTest
+
+    Private Site As New TestSite
+    Private Main As frmBrowser
+
+    Public Sub New()
+        Site.Add("/a", "<html><head><title>Page A</title></head><body><p>Hello <a href=""/b"">to B</a></p></body></html>")
+        Site.Add("/b", "<html><head><title>Page B</title></head><body>Second page</body></html>")
+        Site.Add("/popup", "<title>Pop</title><a href=""/b"" target=""_blank"">a new window</a>")
+        DB.AddAllowedSite("127.0.0.1")
+        DB.HomePage = Site.Root & "b"
+    End Sub
+
+    ''' <summary>Shows the main form as the program does, once its start has gone by.</summary>
+    Private Sub Start()
+        Main = New frmBrowser
+        Main.Show()
+        Application.DoEvents()
+        Dialogs.Clear()
+        Main.btnHome.PerformClick()
+    End Sub
+
+    Private Sub Go(ByVal URL As String)
+        Main.Browser.Navigate(URL)
+    End Sub
+
+    ''' <summary>Presses keys on the X display in the control given the focus, as the user types them.</summary>
+    Private Sub Press(ByVal Target As Control, ByVal Keys As String)
+        Target.FindForm.Activate()
+        WaitFor(Function() Form.ActiveForm Is Target.FindForm)
+        Target.Focus()
+        Diagnostics.Process.Start("xdotool", "key " & Keys).WaitForExit()
+        Dim Until As Date = Now.AddMilliseconds(300)
+        Do While Now < Until
+            Application.DoEvents()
+        Loop
+    End Sub
+
+    <Fact>
+    Public Sub TypingAnAddressGoesThereAndTheFormFollowsThePage()
+        Start()
+        Dim Asked As Integer = Site.Requests.Count
+        Main.cboAddress.Text = ""
+        Press(Main.cboAddress.Control, "Return")
+        Assert.Equal(Asked, Site.Requests.Count)
+        Assert.Empty(Dialogs)
+        Main.cboAddress.Text = Site.Root & "a"
+        Press(Main.cboAddress.Control, "Return")
+        Assert.Equal("Page A - Little Explorer", Main.Text)
+        Assert.Equal("Done", Main.lblStatus.Text)
+        Assert.Contains(Site.Root & "a", Main.cboAddress.Items.Cast(Of Object).Select(Function(I) I.ToString))
+        Assert.Equal(SystemColors.Window, Main.cboAddress.BackColor)
+        Main.cboAddress.Text = "not an address"
+        Press(Main.cboAddress.Control, "Return")
+        Assert.Equal({"MessageBoxForm: Invalid Address"}, Dialogs)
+        Assert.Equal("Page A - Little Explorer", Main.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ButtonsAndKeysMoveThroughThePages()
+        Start()
+        Assert.Equal("Page B - Little Explorer", Main.Text)
+        Go(Site.Root & "a")
+        Assert.True(Main.btnBack.Enabled)
+        Assert.False(Main.btnForward.Enabled)
+        Main.btnBack.PerformClick()
+        Assert.Equal("Page B - Little Explorer", Main.Text)
+        Assert.True(Main.btnForward.Enabled)
+        Press(Main.cboAddress.Control, "alt+Right")
+        Assert.Equal("Page A - Little Explorer", Main.Text)
+        Press(Main.cboAddress.Control, "alt+Left")
+        Assert.Equal("Page B - Little Explorer", Main.Text)
+        Go(Site.Root & "a")
+        Press(Main.cboAddress.Control, "alt+Home")
+        Assert.Equal("Page B - Little Explorer", Main.Text)
+        Dim Asked As Integer = Site.Requests.Count
+        Press(Main.cboAddress.Control, "F5")
+        Assert.True(Site.Requests.Count > Asked)
+        Asked = Site.Requests.Count
+        Main.btnRefresh.PerformClick()
+        Assert.Equal(Asked + 1, Site.Requests.Count)
+        Main.btnStop.PerformClick()
+        Press(Main.cboAddress.Control, "Escape")
+        Main.btnPrint.Select()
+        Press(Main.btnPrint.Owner, "ctrl+d")
+        Assert.True(Main.cboAddress.Focused)
+    End Sub
+
+    <Fact>
+    Public Sub TheFilterBlocksWhatItsRulesBlock()
+        Dim Blocked As String = Site.Root.Replace("127.0.0.1", "localhost") & "a"
+        Start()
+        Dim Cases As New Dictionary(Of String, String) From {
+            {Blocked, "blocked site 'localhost' because it is not in the allowed sites list."},
+            {"mailto:someone@example.org", "because it is an e-mail link."},
+            {"aim:goim?screenname=someone", "because it is an instant messaging link."},
+            {"ftp://127.0.0.1/file", "because the link type is not allowed."}}
+        For Each Rule In Cases
+            Main.pnlInfoBar.Visible = False
+            Go(Rule.Key)
+            Assert.True(Main.pnlInfoBar.Visible)
+            Assert.EndsWith(Rule.Value, Main.lblInfoBar.Text)
+            Assert.Equal("Page B - Little Explorer", Main.Text)
+        Next
+        WaitFor(Function() Not Main.pnlInfoBar.Visible)
+        DB.AllowAllSites = True
+        Go(Blocked)
+        Assert.Equal("Page A - Little Explorer", Main.Text)
+        Assert.False(Main.pnlInfoBar.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub ANewWindowOpensInAPopupWithTheSameFilter()
+        Start()
+        Go(Site.Root & "popup")
+        Press(Main.Browser.Controls(0), "Tab Return")
+        WaitFor(Function() Application.OpenForms.OfType(Of frmPopup).Any)
+        Dim Popup As frmPopup = Application.OpenForms.OfType(Of frmPopup).Single
+        Assert.Equal("Page B - Little Explorer", Popup.Text)
+        Assert.Equal("Pop - Little Explorer", Main.Text)
+        Popup.Browser.Navigate(Site.Root.Replace("127.0.0.1", "localhost") & "a")
+        Assert.True(Popup.pnlInfoBar.Visible)
+        Assert.EndsWith("blocked site 'localhost' because it is not in the allowed sites list.", Popup.lblInfoBar.Text)
+    End Sub
+
+    <Fact>
+    Public Sub AFileDownloadIsBlocked()
+        Site.Add("/game.zip", "application/zip", {1, 2, 3})
+        Start()
+        Go(Site.Root & "game.zip")
+        Assert.True(Site.Asked("/game.zip"))
+        Assert.Equal("Little Explorer blocked '" & Site.Root & "b' from downloading a file.", Main.lblInfoBar.Text)
+        Assert.Equal("Page B - Little Explorer", Main.Text)
+    End Sub
+
+    <Fact>
+    Public Sub KeysAndRightClicksInsideThePageGoToThePage()
+        Start()
+        Dim View As Control = Main.Browser.Controls(0)
+        Press(View, "ctrl+p")
+        Assert.Equal({"PrintPreviewDialog: "}, Dialogs)
+        Press(View, "ctrl+d")
+        Assert.True(Main.cboAddress.Focused)
+        View.ContextMenuStrip.Show(View, Point.Empty)
+        Application.DoEvents()
+        Assert.False(View.ContextMenuStrip.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub TheFavoritesMenuGoesToAFavorite()
+        DB.AddFavorite("Page A", Site.Root & "a")
+        Start()
+        Dim Favorite As ToolStripItem = Main.btnFavorites.DropDownItems.Cast(Of ToolStripItem).Single
+        Assert.Equal("Page A", Favorite.Text)
+        Favorite.PerformClick()
+        Assert.Equal("Page A - Little Explorer", Main.Text)
+        WaitFor(Function() Site.Asked("/favicon.ico"))
+    End Sub
+
+    <Fact>
+    Public Sub FavIconFindsTheShortcutIconOrFallsBackToTheSiteRoot()
+        Dim Png As New IO.MemoryStream
+        My.Resources.IMG_HOME.Save(Png, Imaging.ImageFormat.Png)
+        Site.Add("/icon.png", "image/png", Png.ToArray)
+        Site.Add("/linked", "<head><LINK REL=""Shortcut Icon"" href=""icon.png""></head>")
+        Assert.NotNull(FavIcon.GetFavIcon(Site.Root & "linked"))
+        Assert.True(Site.Asked("/icon.png"))
+        Assert.Null(FavIcon.GetFavIcon(Site.Root & "b"))
+        Assert.True(Site.Asked("/favicon.ico"))
+    End Sub
+
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
+        Site.Dispose()
+    End Sub
+End Class
