@@ -245,8 +245,8 @@ Public Class frmBrowser
                     Me.MinimizeBox = False
                     Me.TopMost = True
                     Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
-                    Me.WindowState = FormWindowState.Maximized
                     Me.Show()
+                    Me.WindowState = FormWindowState.Maximized
 
                     ' Add the lockdown functionality
                     btnExit.Visible = True

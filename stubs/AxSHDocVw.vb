@@ -2,10 +2,12 @@
 ' rebuilt here. It fetches http and https pages for real, raises the DWebBrowserEvents2 events the
 ' way the forms expect them, and shows a page in its plainest form: the title and the text, with
 ' links that can be clicked. Pages are fetched while the caller waits, so Stop has nothing to stop.
+' Of a page's script it runs only window.open and window.close.
 Imports System.ComponentModel
 Imports System.Drawing.Printing
 Imports System.IO
 Imports System.Net
+Imports System.Text.RegularExpressions
 
 Namespace Global.SHDocVw
 
@@ -203,6 +205,7 @@ Namespace Global.AxSHDocVw
 
         Private Sub Load(ByVal URL As String, ByVal ToHistoryIndex As Integer)
             Dim Scheme As String = URL.Split(":"c)(0).ToLower
+            If Scheme = "javascript" Then RunScript(URL)
             If Scheme <> "http" AndAlso Scheme <> "https" Then Exit Sub
             SetBusy(True)
             RaiseEvent StatusTextChange(Me, New DWebBrowserEvents2_StatusTextChangeEvent With {.text = "Opening page " & URL & "..."})
@@ -256,6 +259,44 @@ Namespace Global.AxSHDocVw
             RaiseEvent SetSecureLockIcon(Me, New DWebBrowserEvents2_SetSecureLockIconEvent With {.secureLockIcon = If(URL.ToLower.StartsWith("https:"), 2, 0)})
         End Sub
 
+        ''' <summary>
+        ''' No script is run but the two calls by which a page handles windows: window.open(url,
+        ''' name, features) and window.close().
+        ''' </summary>
+        Private Sub RunScript(ByVal Script As String)
+            Dim Open As Match = Regex.Match(Script, "window\.open\('([^']*)'(?:,'[^']*'(?:,'([^']*)')?)?\)")
+            If Open.Success Then
+                OpenWindow(New Uri(New Uri(LocationURL), Open.Groups(1).Value).ToString, Open.Groups(2).Value)
+            ElseIf Script.Contains("window.close()") Then
+                RaiseEvent WindowClosing(Me, New DWebBrowserEvents2_WindowClosingEvent)
+            End If
+        End Sub
+
+        ''' <summary>The browser that NewWindow2 hands back takes the window's features, then navigates.</summary>
+        Private Sub OpenWindow(ByVal URL As String, ByVal Features As String)
+            Dim NewWindow As New DWebBrowserEvents2_NewWindow2Event
+            RaiseEvent NewWindow2(Me, NewWindow)
+            Dim Window As AxWebBrowser = TryCast(NewWindow.ppDisp, AxWebBrowser)
+            If NewWindow.cancel OrElse Window Is Nothing Then Exit Sub
+            If Features <> "" Then Window.SetFeatures(Features)
+            Window.Navigate(URL)
+        End Sub
+
+        ''' <summary>As in Internet Explorer, a feature that the list leaves out is off.</summary>
+        Private Sub SetFeatures(ByVal Features As String)
+            Dim F As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+            For Each M As Match In Regex.Matches(Features, "(\w+)=(\w+)")
+                F(M.Groups(1).Value) = M.Groups(2).Value.ToLower
+            Next
+            Dim Value As Func(Of String, String) = Function(Name) If(F.ContainsKey(Name), F(Name), "")
+            RaiseEvent WindowSetResizable(Me, New DWebBrowserEvents2_WindowSetResizableEvent With {.resizable = Value("resizable") = "yes" OrElse Value("resizable") = "1"})
+            RaiseEvent OnStatusBar(Me, New DWebBrowserEvents2_OnStatusBarEvent With {.statusBar = Value("status") = "yes" OrElse Value("status") = "1"})
+            If Value("left") <> "" Then RaiseEvent WindowSetLeft(Me, New DWebBrowserEvents2_WindowSetLeftEvent With {.left = Value("left")})
+            If Value("top") <> "" Then RaiseEvent WindowSetTop(Me, New DWebBrowserEvents2_WindowSetTopEvent With {.top = Value("top")})
+            If Value("width") <> "" Then RaiseEvent WindowSetWidth(Me, New DWebBrowserEvents2_WindowSetWidthEvent With {.width = Value("width")})
+            If Value("height") <> "" Then RaiseEvent WindowSetHeight(Me, New DWebBrowserEvents2_WindowSetHeightEvent With {.height = Value("height")})
+        End Sub
+
         Private Sub SetBusy(ByVal Value As Boolean)
             _Busy = Value
             RaiseEvent CommandStateChange(Me, New DWebBrowserEvents2_CommandStateChangeEvent With {.command = SHDocVw.CommandStateChangeConstants.CSC_UPDATECOMMANDS, .enable = True})
@@ -263,11 +304,10 @@ Namespace Global.AxSHDocVw
 
         Private Sub View_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles View.LinkClicked
             Dim A As mshtml.HTMLElement = e.Link.LinkData
-            Dim Target As String = New Uri(New Uri(LocationURL), A.href).ToString
+            Dim Target As String = A.href
+            If Not Target.ToLower.StartsWith("javascript:") Then Target = New Uri(New Uri(LocationURL), Target).ToString
             If String.Equals(A.getAttribute("target"), "_blank", StringComparison.OrdinalIgnoreCase) Then
-                Dim NewWindow As New DWebBrowserEvents2_NewWindow2Event
-                RaiseEvent NewWindow2(Me, NewWindow)
-                If Not NewWindow.cancel AndAlso TypeOf NewWindow.ppDisp Is AxWebBrowser Then CType(NewWindow.ppDisp, AxWebBrowser).Navigate(Target)
+                OpenWindow(Target, "")
             Else
                 Navigate(Target)
             End If

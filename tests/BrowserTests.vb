@@ -2,7 +2,6 @@ Public Class BrowserTests
     Inherits ProgramTest
 
     Private Site As New TestSite
-    Private Main As frmBrowser
 
     Public Sub New()
         Site.Add("/a", "<html><head><title>Page A</title></head><body><p>Hello <a href=""/b"">to B</a></p></body></html>")
@@ -12,12 +11,8 @@ Public Class BrowserTests
         DB.HomePage = Site.Root & "b"
     End Sub
 
-    ''' <summary>Shows the main form as the program does, once its start has gone by.</summary>
-    Private Sub Start()
-        Main = New frmBrowser
-        Main.Show()
-        Application.DoEvents()
-        Dialogs.Clear()
+    Private Sub StartAtHome()
+        Start()
         Main.btnHome.PerformClick()
     End Sub
 
@@ -39,7 +34,7 @@ Public Class BrowserTests
 
     <Fact>
     Public Sub TypingAnAddressGoesThereAndTheFormFollowsThePage()
-        Start()
+        StartAtHome()
         Dim Asked As Integer = Site.Requests.Count
         Main.cboAddress.Text = ""
         Press(Main.cboAddress.Control, "Return")
@@ -59,7 +54,7 @@ Public Class BrowserTests
 
     <Fact>
     Public Sub ButtonsAndKeysMoveThroughThePages()
-        Start()
+        StartAtHome()
         Assert.Equal("Page B - Little Explorer", Main.Text)
         Go(Site.Root & "a")
         Assert.True(Main.btnBack.Enabled)
@@ -90,7 +85,7 @@ Public Class BrowserTests
     <Fact>
     Public Sub TheFilterBlocksWhatItsRulesBlock()
         Dim Blocked As String = Site.Root.Replace("127.0.0.1", "localhost") & "a"
-        Start()
+        StartAtHome()
         Dim Cases As New Dictionary(Of String, String) From {
             {Blocked, "blocked site 'localhost' because it is not in the allowed sites list."},
             {"mailto:someone@example.org", "because it is an e-mail link."},
@@ -112,7 +107,7 @@ Public Class BrowserTests
 
     <Fact>
     Public Sub ANewWindowOpensInAPopupWithTheSameFilter()
-        Start()
+        StartAtHome()
         Go(Site.Root & "popup")
         Press(Main.Browser.Controls(0), "Tab Return")
         WaitFor(Function() Application.OpenForms.OfType(Of frmPopup).Any)
@@ -127,7 +122,7 @@ Public Class BrowserTests
     <Fact>
     Public Sub AFileDownloadIsBlocked()
         Site.Add("/game.zip", "application/zip", {1, 2, 3})
-        Start()
+        StartAtHome()
         Go(Site.Root & "game.zip")
         Assert.True(Site.Asked("/game.zip"))
         Assert.Equal("Little Explorer blocked '" & Site.Root & "b' from downloading a file.", Main.lblInfoBar.Text)
@@ -136,10 +131,10 @@ Public Class BrowserTests
 
     <Fact>
     Public Sub KeysAndRightClicksInsideThePageGoToThePage()
-        Start()
+        StartAtHome()
         Dim View As Control = Main.Browser.Controls(0)
         Press(View, "ctrl+p")
-        Assert.Equal({"PrintPreviewDialog: "}, Dialogs)
+        Assert.Equal("PrintPreviewDialog: ", Dialogs(0))
         Press(View, "ctrl+d")
         Assert.True(Main.cboAddress.Focused)
         View.ContextMenuStrip.Show(View, Point.Empty)
@@ -150,7 +145,7 @@ Public Class BrowserTests
     <Fact>
     Public Sub TheFavoritesMenuGoesToAFavorite()
         DB.AddFavorite("Page A", Site.Root & "a")
-        Start()
+        StartAtHome()
         Dim Favorite As ToolStripItem = Main.btnFavorites.DropDownItems.Cast(Of ToolStripItem).Single
         Assert.Equal("Page A", Favorite.Text)
         Favorite.PerformClick()

@@ -6,8 +6,9 @@ Imports System.Threading
 
 ''' <summary>
 ''' Each test starts on a fresh working copy of the default database, opened as the program opens
-''' it, and answers the dialogs that the program shows: each new modal form is handed to the next
-''' answer queued by the test, or closed when none is left. Their names and captions are kept.
+''' it, and answers the dialogs that the program shows: each of the program's own dialogs is handed
+''' to the next answer queued by the test; the others, and those left without an answer, are closed.
+''' Their names and captions are kept.
 ''' </summary>
 Public MustInherit Class ProgramTest
     Implements IDisposable
@@ -15,7 +16,9 @@ Public MustInherit Class ProgramTest
     Public Shared ReadOnly DataFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "/VelvoVo/Little Explorer"
     Protected Answers As New Queue(Of Action(Of Form))
     Protected Dialogs As New List(Of String)
+    Protected Main As frmBrowser
     Private Seen As New List(Of Form)
+    Private Answered As New List(Of Form)
     Private WithEvents DialogTimer As New Windows.Forms.Timer With {.Interval = 50}
 
     Public Sub New()
@@ -26,13 +29,30 @@ Public MustInherit Class ProgramTest
         DialogTimer.Start()
     End Sub
 
+    ''' <summary>
+    ''' An answer runs from the dialog's own message loop, outside the timer, so that the dialogs it
+    ''' opens are answered too. A dialog with no answer is closed, again until it is gone.
+    ''' </summary>
     Private Sub DialogTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles DialogTimer.Tick
         For Each F As Form In Application.OpenForms.Cast(Of Form).ToList
-            If F.Modal AndAlso Not Seen.Contains(F) Then
+            If Not (F.Modal AndAlso F.Visible AndAlso F.IsHandleCreated) Then Continue For
+            If Not Seen.Contains(F) Then
                 Seen.Add(F)
                 Dialogs.Add(F.GetType.Name & ": " & F.Text)
-                If Answers.Count > 0 Then Answers.Dequeue()(F) Else F.Close()
+                If F.GetType.Namespace = "LittleExplorer" AndAlso Answers.Count > 0 Then
+                    Dim Answer As Action(Of Form) = Answers.Dequeue()
+                    Answered.Add(F)
+                    F.BeginInvoke(New MethodInvoker(Sub()
+                                                        Try
+                                                            Answer(F)
+                                                        Catch ex As Exception
+                                                            Dialogs.Add("The answer failed: " & ex.Message)
+                                                            F.Close()
+                                                        End Try
+                                                    End Sub))
+                End If
             End If
+            If Not Answered.Contains(F) Then F.Close()
         Next
     End Sub
 
@@ -44,6 +64,14 @@ Public MustInherit Class ProgramTest
             Application.DoEvents()
             Thread.Sleep(10)
         Loop
+    End Sub
+
+    ''' <summary>Shows the main form as the program does, once its start has gone by.</summary>
+    Protected Sub Start()
+        Main = New frmBrowser
+        Main.Show()
+        Application.DoEvents()
+        Dialogs.Clear()
     End Sub
 
     ''' <summary>An answer that types the password into frmPassword and presses OK.</summary>
