@@ -120,6 +120,28 @@ Public Class BrowserTests
     End Sub
 
     <Fact>
+    Public Sub ThePageSizesPlacesAndClosesItsPopup()
+        Site.Add("/opener", "<a href=""javascript:window.open('/closer','w','width=300,height=200,left=10,top=20,resizable=no,status=no')"">open</a>")
+        Site.Add("/closer", "<title>Closer</title><a href=""javascript:window.close()"">close</a>")
+        StartAtHome()
+        Go(Site.Root & "opener")
+        Press(Main.Browser.Controls(0), "Tab Return")
+        Dim Popup As frmPopup = Application.OpenForms.OfType(Of frmPopup).Single
+        Assert.Equal("Closer - Little Explorer", Popup.Text)
+        Assert.Equal(New Size(300, 200), Popup.Size)
+        Assert.Equal(New Point(10, 20), Popup.Location)
+        Assert.Equal(FormBorderStyle.Fixed3D, Popup.FormBorderStyle)
+        Assert.False(Popup.MaximizeBox Or Popup.StatusBar.Visible)
+        Press(Popup.Browser.Controls(0), "ctrl+p")
+        Assert.Empty(Dialogs)
+        Press(Popup.Browser.Controls(0), "Tab Return")
+        Assert.True(Popup.IsDisposed)
+        Go(Site.Root & "closer")
+        Press(Main.Browser.Controls(0), "Tab Return")
+        Assert.False(Main.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub AFileDownloadIsBlocked()
         Site.Add("/game.zip", "application/zip", {1, 2, 3})
         StartAtHome()
