@@ -224,7 +224,7 @@ Namespace Global.AxSHDocVw
                         ShowPage(Page, Response.ResponseUri.ToString, ToHistoryIndex)
                     End If
                 End Using
-            Catch ex As WebException
+            Catch ex As Exception
                 _Document = Nothing
                 View.Links.Clear()
                 View.Text = "The page " & URL & " cannot be shown." & vbCrLf & ex.Message
