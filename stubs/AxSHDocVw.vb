@@ -226,7 +226,7 @@ Namespace Global.AxSHDocVw
                 End Using
             Catch ex As Exception
                 _Document = Nothing
-                View.Links.Clear()
+                View.ClearLinks()
                 View.Text = "The page " & URL & " cannot be shown." & vbCrLf & ex.Message
             End Try
             RaiseEvent ProgressChange(Me, New DWebBrowserEvents2_ProgressChangeEvent With {.progress = -1, .progressMax = 100})
@@ -244,7 +244,7 @@ Namespace Global.AxSHDocVw
             Else
                 HistoryIndex = ToHistoryIndex
             End If
-            View.Links.Clear()
+            View.ClearLinks()
             View.Text = Page.Text
             Dim Anchors As mshtml.HTMLElementCollection = Page.all.tags("a")
             For I As Integer = 0 To Anchors.length - 1
@@ -347,6 +347,15 @@ Namespace Global.AxSHDocVw
                 End If
                 Return ProcessKeyEventArgs(m)
             End Function
+
+            ''' <summary>
+            ''' Mono's LinkLabel keeps the index of its focused link when its links are cleared, and reads
+            ''' it past the end of a shorter list when the focus moves; so the index goes with the links.
+            ''' </summary>
+            Public Sub ClearLinks()
+                Links.Clear()
+                GetType(LinkLabel).GetField("focused_index", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.SetValue(Me, -1)
+            End Sub
 
             Protected Overrides Sub OnMouseMove(ByVal e As MouseEventArgs)
                 MyBase.OnMouseMove(e)

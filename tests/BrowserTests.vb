@@ -108,6 +108,11 @@ Public Class BrowserTests
     <Fact>
     Public Sub ANewWindowOpensInAPopupWithTheSameFilter()
         StartAtHome()
+        Go(Site.Root & "a")
+        Press(Main.Browser.Controls(0), "Tab Return")
+        Assert.Equal("Page B - Little Explorer", Main.Text)
+        Main.cboAddress.Focus()
+        Assert.True(Main.cboAddress.Focused)
         Go(Site.Root & "popup")
         Press(Main.Browser.Controls(0), "Tab Return")
         WaitFor(Function() Application.OpenForms.OfType(Of frmPopup).Any)
