@@ -23,10 +23,15 @@ Public Class FavIcon
 
             Dim HttpS As Stream = HttpWReply.GetResponseStream()
 
-            Dim I As Image = Image.FromStream(HttpS)
+            ' The image keeps reading its stream for as long as it lives, so it gets a copy in
+            ' memory and the response is closed before the data is read as an image.
+            Dim MemS As New MemoryStream
+            HttpS.CopyTo(MemS)
 
             HttpS.Close()
             HttpWReply.Close()
+
+            Dim I As Image = Image.FromStream(MemS)
 
             Return I
 
@@ -48,9 +53,7 @@ Public Class FavIcon
         Dim HmtlS As Stream = HttpWReply.GetResponseStream()
         Dim SR As StreamReader = New StreamReader(HmtlS)
 
-        ' The page is lowercased so the rel comparison below matches regardless of the page's
-        ' case.
-        Dim Html As String = SR.ReadToEnd.ToLower
+        Dim Html As String = SR.ReadToEnd
 
         SR.Close()
         HmtlS.Close()
@@ -69,9 +72,9 @@ Public Class FavIcon
         ' loop through link elements
         For H = 0 To HDoc.all.tags("link").length - 1
             LL = HDoc.all.tags("link").item(H)
-            ' Only the exact rel value "shortcut icon" is recognised. Any other value leads to the
-            ' fallback.
-            If LL.rel = "shortcut icon" Then
+            ' Only the rel value "shortcut icon", in any case, is recognised. Any other value leads
+            ' to the fallback.
+            If LCase(LL.rel) = "shortcut icon" Then
                 Dim ULink As New Uri(U, LL.href)
                 Return ULink.ToString
             End If

@@ -520,7 +520,7 @@ Public Class frmBrowser
         ' Play the sound
         Try
             My.Computer.Audio.Play(Application.StartupPath & "\blocked.wav")
-        Finally
+        Catch
         End Try
 
         ' Set the infobar timer
@@ -531,7 +531,8 @@ Public Class frmBrowser
     Private Sub FavIconWorker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         Dim existingFav = CType(e.Argument, ToolStripMenuItem)
         Dim bmp As Image = FavIcon.GetFavIcon(existingFav.ToolTipText)
-        If (bmp IsNot Nothing) And (existingFav IsNot Nothing) Then existingFav.Image = bmp
+        ' The menu belongs to the form's thread, so the icon is handed over to it.
+        If (bmp IsNot Nothing) And (existingFav IsNot Nothing) Then Me.BeginInvoke(New MethodInvoker(Sub() existingFav.Image = bmp))
 
         ' Cleanup the background worker
         Dim FavIconWorker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)

@@ -102,7 +102,6 @@ Public Class frmException
 
             smtp.Send(mMessage)
             MsgBox("Your error report was was successfully sent.  Please contact " & vbCrLf & "technical support for more assistance.", MsgBoxStyle.Information, "Error Report Sent")
-            mMessage.Dispose()
 
             ' Exits only after a successful send. On failure the dialog stays open, so the user
             ' can retry or choose Don't Send.
@@ -112,6 +111,9 @@ Public Class frmException
 
             MsgBox("Could not send error report.  Please check your " & vbCrLf & "Internet connection and try again.", MsgBoxStyle.Exclamation, "Could Not Send Error Report")
 
+        Finally
+            mMessage.Dispose()
+            smtp.Dispose()
         End Try
 
     End Sub

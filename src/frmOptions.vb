@@ -16,8 +16,6 @@ Public Class frmOptions
     Private DeletedFavoriteIDs As New List(Of Integer)
 
     Private Sub frmOptions_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Cross-thread checks are turned off because FavIconWorker_DoWork adds to imglstFavorites
-        ' and sets item image keys from worker threads.
         Control.CheckForIllegalCrossThreadCalls = False
         Me.Cursor = Cursors.WaitCursor
 
@@ -368,9 +366,12 @@ Public Class frmOptions
 
         ' When no icon is found the item keeps the document icon at index 0.
         If Not imgFavIcon Is Nothing And Not itmFavorite Is Nothing Then
-            ' The URL doubles as the image key, so ImageKey below finds the icon just added.
-            imglstFavorites.Images.Add(itmFavorite.ToolTipText, imgFavIcon)
-            itmFavorite.ImageKey = itmFavorite.ToolTipText
+            ' The URL doubles as the image key, so ImageKey below finds the icon just added. The
+            ' list belongs to the dialog's thread, so both are done there.
+            Me.BeginInvoke(New MethodInvoker(Sub()
+                                                 imglstFavorites.Images.Add(itmFavorite.ToolTipText, imgFavIcon)
+                                                 itmFavorite.ImageKey = itmFavorite.ToolTipText
+                                             End Sub))
         End If
 
         ' Each worker disposes itself when its work ends.

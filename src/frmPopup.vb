@@ -239,7 +239,7 @@ Public Class frmPopup
     pnlInfoBar.Visible = True
     Try
       My.Computer.Audio.Play(Application.StartupPath & "\blocked.wav")
-    Finally
+    Catch
     End Try
     ' Stopping before starting restarts the countdown, so each new block keeps the bar visible for
     ' a full 5 seconds.

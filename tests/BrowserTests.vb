@@ -169,22 +169,50 @@ Public Class BrowserTests
         Assert.False(View.ContextMenuStrip.Visible)
     End Sub
 
+    Private Shared Function IconPng() As Byte()
+        Dim Png As New IO.MemoryStream
+        My.Resources.IMG_HOME.Save(Png, Imaging.ImageFormat.Png)
+        Return Png.ToArray
+    End Function
+
+    ''' <summary>
+    ''' The site icons arrive while the form's thread sleeps, and show only once it is free: the
+    ''' menu and the list of Options belong to that thread.
+    ''' </summary>
     <Fact>
     Public Sub TheFavoritesMenuGoesToAFavorite()
+        Site.Add("/favicon.ico", "image/png", IconPng)
         DB.AddFavorite("Page A", Site.Root & "a")
         StartAtHome()
+        Main.LoadFavorites()
         Dim Favorite As ToolStripItem = Main.btnFavorites.DropDownItems.Cast(Of ToolStripItem).Single
+        Dim Document As Image = Favorite.Image
+        Threading.Thread.Sleep(1000)
+        Assert.Same(Document, Favorite.Image)
+        WaitFor(Function() Favorite.Image IsNot Document)
         Assert.Equal("Page A", Favorite.Text)
         Favorite.PerformClick()
         Assert.Equal("Page A - Little Explorer", Main.Text)
-        WaitFor(Function() Site.Asked("/favicon.ico"))
+
+        Dim Before As String = Nothing, After As String = Nothing
+        Site.Delay = 500
+        Answers.Enqueue(Password(DB.Password))
+        Answers.Enqueue(Sub(F)
+                            Dim Item As ListViewItem = CType(F, frmOptions).lvwFavorites.Items(0)
+                            Threading.Thread.Sleep(2000)
+                            Before = Item.ImageKey
+                            WaitFor(Function() Item.ImageKey <> "")
+                            After = Item.ImageKey
+                            CType(F, frmOptions).btnCancel.PerformClick()
+                        End Sub)
+        Main.btnOptions.PerformClick()
+        Assert.Equal("", Before)
+        Assert.Equal(Site.Root & "a", After)
     End Sub
 
     <Fact>
     Public Sub FavIconFindsTheShortcutIconOrFallsBackToTheSiteRoot()
-        Dim Png As New IO.MemoryStream
-        My.Resources.IMG_HOME.Save(Png, Imaging.ImageFormat.Png)
-        Site.Add("/icon.png", "image/png", Png.ToArray)
+        Site.Add("/icon.png", "image/png", IconPng)
         Site.Add("/linked", "<head><LINK REL=""Shortcut Icon"" href=""icon.png""></head>")
         Assert.NotNull(FavIcon.GetFavIcon(Site.Root & "linked"))
         Assert.True(Site.Asked("/icon.png"))

@@ -97,6 +97,8 @@ Public Class TestSite
 
     Public ReadOnly Root As String
     Public ReadOnly Requests As New List(Of String)
+    ''' <summary>How long each answer waits, in milliseconds.</summary>
+    Public Delay As Integer
     Private Pages As New Dictionary(Of String, KeyValuePair(Of String, Byte()))
     Private Listener As New HttpListener
 
@@ -135,6 +137,7 @@ Public Class TestSite
             Requests.Add(Path)
             If Not Pages.TryGetValue(Path, Page) Then Context.Response.StatusCode = 404
         End SyncLock
+        Thread.Sleep(Delay)
         If Page.Value IsNot Nothing Then
             Context.Response.ContentType = Page.Key
             Context.Response.OutputStream.Write(Page.Value, 0, Page.Value.Length)
