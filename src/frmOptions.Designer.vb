@@ -52,8 +52,8 @@ Partial Class frmOptions
         Me.lblPrintingNote = New System.Windows.Forms.Label
         Me.chkPrintPassword = New System.Windows.Forms.CheckBox
         Me.grpHomePage = New System.Windows.Forms.GroupBox
-        Me.cboUseDefault = New System.Windows.Forms.Button
-        Me.cboUseCurrent = New System.Windows.Forms.Button
+        Me.btnUseDefault = New System.Windows.Forms.Button
+        Me.btnUseCurrent = New System.Windows.Forms.Button
         Me.cboHomePage = New System.Windows.Forms.ComboBox
         Me.tabOptions = New System.Windows.Forms.TabControl
         Me.pgAbout = New System.Windows.Forms.TabPage
@@ -397,8 +397,8 @@ Partial Class frmOptions
         '
         'grpHomePage
         '
-        Me.grpHomePage.Controls.Add(Me.cboUseDefault)
-        Me.grpHomePage.Controls.Add(Me.cboUseCurrent)
+        Me.grpHomePage.Controls.Add(Me.btnUseDefault)
+        Me.grpHomePage.Controls.Add(Me.btnUseCurrent)
         Me.grpHomePage.Controls.Add(Me.cboHomePage)
         Me.grpHomePage.Location = New System.Drawing.Point(11, 11)
         Me.grpHomePage.Name = "grpHomePage"
@@ -407,23 +407,23 @@ Partial Class frmOptions
         Me.grpHomePage.TabStop = False
         Me.grpHomePage.Text = "Home Page"
         '
-        'cboUseDefault
+        'btnUseDefault
         '
-        Me.cboUseDefault.Location = New System.Drawing.Point(215, 57)
-        Me.cboUseDefault.Name = "cboUseDefault"
-        Me.cboUseDefault.Size = New System.Drawing.Size(107, 25)
-        Me.cboUseDefault.TabIndex = 2
-        Me.cboUseDefault.Text = "Use Default"
-        Me.cboUseDefault.UseVisualStyleBackColor = True
+        Me.btnUseDefault.Location = New System.Drawing.Point(215, 57)
+        Me.btnUseDefault.Name = "btnUseDefault"
+        Me.btnUseDefault.Size = New System.Drawing.Size(107, 25)
+        Me.btnUseDefault.TabIndex = 2
+        Me.btnUseDefault.Text = "Use Default"
+        Me.btnUseDefault.UseVisualStyleBackColor = True
         '
-        'cboUseCurrent
+        'btnUseCurrent
         '
-        Me.cboUseCurrent.Location = New System.Drawing.Point(101, 57)
-        Me.cboUseCurrent.Name = "cboUseCurrent"
-        Me.cboUseCurrent.Size = New System.Drawing.Size(108, 25)
-        Me.cboUseCurrent.TabIndex = 1
-        Me.cboUseCurrent.Text = "Use Current"
-        Me.cboUseCurrent.UseVisualStyleBackColor = True
+        Me.btnUseCurrent.Location = New System.Drawing.Point(101, 57)
+        Me.btnUseCurrent.Name = "btnUseCurrent"
+        Me.btnUseCurrent.Size = New System.Drawing.Size(108, 25)
+        Me.btnUseCurrent.TabIndex = 1
+        Me.btnUseCurrent.Text = "Use Current"
+        Me.btnUseCurrent.UseVisualStyleBackColor = True
         '
         'cboHomePage
         '
@@ -612,8 +612,8 @@ Partial Class frmOptions
     Friend WithEvents lblPrintingNote As System.Windows.Forms.Label
     Friend WithEvents chkPrintPassword As System.Windows.Forms.CheckBox
     Friend WithEvents grpHomePage As System.Windows.Forms.GroupBox
-    Friend WithEvents cboUseDefault As System.Windows.Forms.Button
-    Friend WithEvents cboUseCurrent As System.Windows.Forms.Button
+    Friend WithEvents btnUseDefault As System.Windows.Forms.Button
+    Friend WithEvents btnUseCurrent As System.Windows.Forms.Button
     Friend WithEvents cboHomePage As System.Windows.Forms.ComboBox
     Friend WithEvents tabOptions As System.Windows.Forms.TabControl
     Friend WithEvents imglstFavorites As System.Windows.Forms.ImageList

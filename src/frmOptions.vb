@@ -113,13 +113,13 @@ Public Class frmOptions
         Me.Close()
     End Sub
 
-    Private Sub cboUseCurrent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboUseCurrent.Click
+    Private Sub btnUseCurrent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUseCurrent.Click
         ' Set home page to current page
         Dim frmBrowser As frmBrowser = Me.Owner
         cboHomePage.Text = frmBrowser.cboAddress.Text
     End Sub
 
-    Private Sub cboUseDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboUseDefault.Click
+    Private Sub btnUseDefault_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUseDefault.Click
         cboHomePage.Text = "http://www.funschool.com"
     End Sub
 

@@ -80,9 +80,9 @@ Public Class OptionsTests
                                      End Sub
         Dim Change As Action(Of frmOptions) = Sub(O)
                                                   Version = O.lblVersion.Text
-                                                  O.cboUseCurrent.PerformClick()
+                                                  O.btnUseCurrent.PerformClick()
                                                   UseCurrent = O.cboHomePage.Text
-                                                  O.cboUseDefault.PerformClick()
+                                                  O.btnUseDefault.PerformClick()
                                                   UseDefault = O.cboHomePage.Text
                                                   O.cboHomePage.Text = "kids.example"
                                                   O.chkPrintPassword.Checked = True
