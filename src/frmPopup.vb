@@ -63,9 +63,8 @@ Public Class frmPopup
           If e.ctrlKey Then
             'Block CTRL-P, -F, -D, -N, -S
             Select Case e.keyCode
-              ' These are the key codes for P, D, F, N and S, the print, favorites, find, new
-              ' window and save shortcuts.
-              Case 80, 68, 70, 78, 83
+              ' The print, favorites, find, new window and save shortcuts.
+              Case Keys.P, Keys.D, Keys.F, Keys.N, Keys.S
                 ' Setting keyCode to 0 marks the key as blocked. The check below then cancels any
                 ' keydown whose keyCode is 0, including one that arrived as 0.
                 e.keyCode = 0
