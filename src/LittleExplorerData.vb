@@ -108,7 +108,7 @@ Public Class LittleExplorerData
             Dim R As OleDbCommand
             R = New OleDbCommand("Update tblConfig Set AllowAllSites = @AllowAllSites", Conn)
             With R.Parameters
-                .Add("@LockDown", OleDbType.Boolean).Value = value
+                .Add("@AllowAllSites", OleDbType.Boolean).Value = value
             End With
             R.ExecuteNonQuery()
         End Set
