@@ -31,9 +31,7 @@ Public Class FavIcon
             HttpS.Close()
             HttpWReply.Close()
 
-            Dim I As Image = Image.FromStream(MemS)
-
-            Return I
+            Return Image.FromStream(MemS)
 
         Catch E As Exception
             Return Nothing
@@ -50,13 +48,13 @@ Public Class FavIcon
 
         Dim HttpWReply As HttpWebResponse = HttpWR.GetResponse()
 
-        Dim HmtlS As Stream = HttpWReply.GetResponseStream()
-        Dim SR As StreamReader = New StreamReader(HmtlS)
+        Dim HtmlS As Stream = HttpWReply.GetResponseStream()
+        Dim SR As StreamReader = New StreamReader(HtmlS)
 
         Dim Html As String = SR.ReadToEnd
 
         SR.Close()
-        HmtlS.Close()
+        HtmlS.Close()
         HttpWReply.Close()
 
         ' load the html into ihtmldocument2 object
