@@ -545,7 +545,7 @@ Public Class frmBrowser
         ' attached.
         Doc = CType(Browser.Document, HTMLDocument)
         If Not (Doc Is Nothing) Then
-            Handler = New DhtmlEventHandler(CType(Doc, mshtml.HTMLDocument))
+            Handler = New DhtmlEventHandler(Doc)
             Handler.Handler = New DHTMLEvent(AddressOf Browser_DHTMLStandardEvent)
             ' One Handler serves both events. Browser_DHTMLStandardEvent tells them apart by
             ' e.type.
