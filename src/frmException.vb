@@ -1,6 +1,5 @@
 Imports System.Net.Mail
 Imports System.Text
-Imports System.Text.StringBuilder
 
 ''' <summary>
 ''' Shows the details of the exception given to the constructor and writes them to the event log.
